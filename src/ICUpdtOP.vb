@@ -281,8 +281,8 @@ Public Class ICUpdtOP
             .Columns("ItemExpiry").Width = 80
             .Columns("BranCode").HeaderText = "Branch"
             .Columns("BranCode").Width = 50
-            .Columns("docno").HeaderText = "Doc"
-            .Columns("docno").Width = 75
+            .Columns("DocNo").HeaderText = "Doc"
+            .Columns("DocNo").Width = 75
             .Columns("ItemBatchNo").Width = 100
             .Columns("MRPRate").Width = 100
             .Columns("ExpDate").Width = 75
