@@ -3,7 +3,7 @@ Imports System.Reflection
 ''' <summary>What the tests share: the menu's login, their own data, and answers to modal forms.</summary>
 Public Module Session
     ''' <summary>Sets the session values as the menu stand-in does, on the MariaDB stand-in.</summary>
-    Public Sub Login(Optional ByVal access As String = "1111")
+    Public Sub Login()
         Dim port As String = If(Environment.GetEnvironmentVariable("GALNODEX_DB_PORT"), "3307")
         dsnCompType = "MYSQL"
         dsnCompStr = "server=127.0.0.1;port=" & port & ";uid=galnodex;pwd=galnodex;database=galnodex;SslMode=None"
@@ -13,7 +13,7 @@ Public Module Session
         sBranCode = "1"
         sBranDesc = "Main Store"
         sYearId = "2026"
-        sAccess = access
+        sAccess = "1111"
         sMenudesc = "Opening Stock"
         sDtQuery = "yyyy-MM-dd"
         sLinkDoc = ""
@@ -34,14 +34,14 @@ Public Module Session
         Return getdata(dsnCompType, dsnCompStr, query)
     End Function
 
-    ''' <summary>An OP line of the branch's document, with its batch.</summary>
+    ''' <summary>A line of the branch's document, with its batch; OP unless a type is named.</summary>
     Public Sub AddLine(ByVal branch As Integer, ByVal docno As String, ByVal item As Integer, ByVal loca As Integer,
                        ByVal qty As Double, ByVal rate As Double, ByVal expdate As String, ByVal sysbatchid As String,
-                       Optional ByVal iscancel As Integer = 0)
+                       Optional ByVal iscancel As Integer = 0, Optional ByVal vochtype As String = "OP")
         Sql(String.Format(Globalization.CultureInfo.InvariantCulture,
             "insert into ictran(brancode,vochtype,vochno,itemcode,locacode,stocktypecode,expdate,batchid,sysbatchid,qty,rate,amount," &
-            "itemconsprice,costamnt,drcrsign,iscancel) values({0},'OP','{1}',{2},{3},1,'{4}','{2}_{4}','{5}',{6},{7},{8},{8},{8},1,{9})",
-            branch, docno, item, loca, expdate, sysbatchid, qty, rate, qty * rate, iscancel))
+            "itemconsprice,costamnt,drcrsign,iscancel) values({0},'{10}','{1}',{2},{3},1,'{4}','{2}_{4}','{5}',{6},{7},{8},{8},{8},1,{9})",
+            branch, docno, item, loca, expdate, sysbatchid, qty, rate, qty * rate, iscancel, vochtype))
     End Sub
 
     Public Function Ctl(Of T As Control)(ByVal form As Form, ByVal name As String) As T
@@ -60,8 +60,8 @@ Public Module Session
         Return list
     End Function
 
-    Public Function Grid(ByVal list As Form) As DataGridView
-        Return Ctl(Of DataGridView)(list, "FindGrid")
+    Public Function Grid(ByVal form As Form) As DataGridView
+        Return Ctl(Of DataGridView)(form, "FindGrid")
     End Function
 
     ''' <summary>The text of a message box, which Mono draws rather than holds in a control.</summary>
@@ -72,36 +72,108 @@ Public Module Session
 
     ''' <summary>Clicks the button of that text on the form.</summary>
     Public Function Press(ByVal answer As String) As Action(Of Form)
+        Return Sub(f As Form) f.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
+    End Function
+
+    ''' <summary>Picks the row of the HelpShow dialog whose column holds the value.</summary>
+    Public Function Pick(ByVal column As String, ByVal value As String) As Action(Of Form)
         Return Sub(f As Form)
-                   For Each b As Button In f.Controls.OfType(Of Button)()
-                       If b.Text.Replace("&", "") = answer Then b.PerformClick() : Exit Sub
-                   Next
-                   Assert.Fail("no button " & answer & " on " & f.Text)
+                   Dim help As DataGridView = Ctl(Of DataGridView)(f, "HelpGrid")
+                   help.CurrentCell = help.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(column).Value.ToString = value).Cells(0)
+                   Ctl(Of Button)(f, "cmdOK").PerformClick()
                End Sub
     End Function
 
-    ''' <summary>The messages of the message boxes that Expect answered.</summary>
-    Public Messages As New List(Of String)
+    ''' <summary>Runs xdotool, as a person types and clicks.</summary>
+    Public Sub Xdo(ByVal args As String)
+        Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False}).WaitForExit()
+    End Sub
+
+    Public Sub ClickInto(ByVal form As Form, ByVal field As String)
+        Dim box As Control = Ctl(Of Control)(form, field)
+        Dim p As Point = box.PointToScreen(New Point(box.Width \ 2, box.Height \ 2))
+        Xdo("mousemove --sync " & p.X & " " & p.Y & " click 1")
+    End Sub
+
+    ''' <summary>
+    ''' Runs the steps one a tick of a timer, so that the keys of one step go through the running
+    ''' message loop (Application.DoEvents skips ProcessCmdKey) before the next step looks.
+    ''' </summary>
+    Public Sub Steps(ByVal ParamArray actions() As Action)
+        Dim queue As New Queue(Of Action)(actions)
+        Dim timer As New Timer With {.Interval = 300}
+        AddHandler timer.Tick, Sub()
+                                   If queue.Count = 1 Then timer.Dispose()
+                                   Try
+                                       queue.Dequeue()()
+                                   Catch ex As Exception
+                                       timer.Dispose()
+                                       Failures.Add(ex.ToString)
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           f.Close()
+                                       Next
+                                   End Try
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>The names of the modal forms that opened since the test began, and the texts of its message boxes.</summary>
+    Public Opened As New List(Of String), Messages As New List(Of String), Failures As New List(Of String)
+    Private watch As Timer
 
     ''' <summary>
     ''' Hands each modal form that opens from now on, in turn, to the next handler, from a timer
-    ''' that ticks inside the modal loop; records the text of each message box.
+    ''' that ticks inside the modal loop. One that opens after the last handler is closed and fails the test.
     ''' </summary>
     Public Sub Expect(ByVal ParamArray handlers() As Action(Of Form))
         Dim queue As New Queue(Of Action(Of Form))(handlers)
         Dim seen As New List(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim timer As New Timer With {.Interval = 100}
-        Messages.Clear()
-        AddHandler timer.Tick,
+        StopExpect()
+        watch = New Timer With {.Interval = 100}
+        AddHandler watch.Tick,
             Sub()
                 Dim opened As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not seen.Contains(f))
                 If opened Is Nothing Then Exit Sub
                 seen.Add(opened)
+                Session.Opened.Add(If(opened.Name = "", opened.GetType.Name, opened.Name))
                 If opened.GetType.Name = "MessageBoxForm" Then Messages.Add(MessageOf(opened))
-                Dim handler As Action(Of Form) = queue.Dequeue()
-                If queue.Count = 0 Then timer.Stop()
-                handler(opened)
+                Try
+                    If queue.Count = 0 Then Throw New Exception("unexpected " & Session.Opened.Last & " " & MessageOf(opened))
+                    queue.Dequeue()(opened)
+                Catch ex As Exception
+                    Failures.Add(ex.Message)
+                    opened.Close()
+                End Try
             End Sub
-        timer.Start()
+        watch.Start()
+    End Sub
+
+    Public Sub StopExpect()
+        If watch IsNot Nothing Then watch.Dispose()
+        watch = Nothing
     End Sub
 End Module
+
+''' <summary>Each test logs in afresh; what it left open is closed, and a failure inside a modal form fails it.</summary>
+Public MustInherit Class FormTest
+    Shared Sub New()
+        AddHandler Application.ThreadException, Sub(sender, e) Failures.Add(e.Exception.ToString)
+    End Sub
+
+    <SetUp>
+    Public Sub Begin()
+        Login()
+        Opened.Clear()
+        Messages.Clear()
+        Failures.Clear()
+    End Sub
+
+    <TearDown>
+    Public Sub Finish()
+        StopExpect()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Close()
+        Next
+        Assert.That(Failures, [Is].Empty)
+    End Sub
+End Class

@@ -9,4 +9,4 @@ stubs/db.sh
 dotnet build tests/GALNODEX.Tests.vbproj
 xvfb-run -a -s "-screen 0 1600x1000x24" sh -c 'openbox >/dev/null 2>&1 & sleep 1;
   mono ${NUGET_PACKAGES:-$HOME/.nuget/packages}/nunit.consolerunner/3.16.3/tools/nunit3-console.exe \
-    tests/bin/Debug/net48/GALNODEX.Tests.dll --noresult'
+    tests/bin/Debug/net48/GALNODEX.Tests.dll --noresult --workers=0'
