@@ -149,11 +149,11 @@ Public Class ICUpdtOPupd
 
             If IsDBNull(dt.Rows(0)("locacode")) Then
             Else
-                locadesc.SelectedValue = Val(dt.Rows(0)("locacode"))
+                locadesc.SelectedValue = dt.Rows(0)("locacode")
             End If
             If IsDBNull(dt.Rows(0)("stocktypecode")) Then
             Else
-                stocktypedesc.SelectedValue = Val(dt.Rows(0)("stocktypecode"))
+                stocktypedesc.SelectedValue = dt.Rows(0)("stocktypecode")
             End If
         End If
 
@@ -455,7 +455,8 @@ Public Class ICUpdtOPupd
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
 
             ' The form closes only when the ictran update succeeded. On failure it stays open with
-            ' the entries intact.
+            ' the entries intact. The list selects the saved document once it refreshes.
+            sSelectedDocNo = docno.Text
             Me.Close()
 
         End If

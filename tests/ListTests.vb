@@ -199,10 +199,10 @@ Public Class ListTests
         Expect(Sub(f) f.Close())
         doubleClick.Invoke(Grid(list), {New DataGridViewCellEventArgs(1, 0)})
         Assert.That(Opened, [Is].EqualTo({"ICUpdtOPupd"}))
-        StopExpect()
         list.Close()
         sAccess = "1011"
         list = OpenList()
+        Expect()
         doubleClick.Invoke(Grid(list), {New DataGridViewCellEventArgs(1, 0)})
         Assert.That(Opened.Count, [Is].EqualTo(1))
     End Sub

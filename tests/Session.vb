@@ -104,17 +104,26 @@ Public Module Session
         Dim timer As New Timer With {.Interval = 300}
         AddHandler timer.Tick, Sub()
                                    If queue.Count = 1 Then timer.Dispose()
-                                   Try
-                                       queue.Dequeue()()
-                                   Catch ex As Exception
-                                       timer.Dispose()
-                                       Failures.Add(ex.ToString)
-                                       For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                           f.Close()
-                                       Next
-                                   End Try
+                                   Post(queue.Dequeue())
                                End Sub
         timer.Start()
+    End Sub
+
+    Private poster As Control
+
+    ''' <summary>
+    ''' Runs the action from the message loop once the timer's tick has returned: Mono fires no
+    ''' tick while one runs, so a modal form that the action opens still gets its answers.
+    ''' </summary>
+    Private Sub Post(ByVal action As Action)
+        If poster Is Nothing Then poster = New Control : poster.CreateControl()
+        poster.BeginInvoke(Sub()
+                               Try
+                                   action()
+                               Catch ex As Exception
+                                   Abandon(ex.ToString)
+                               End Try
+                           End Sub)
     End Sub
 
     ''' <summary>The names of the modal forms that opened since the test began, and the texts of its message boxes.</summary>
@@ -137,15 +146,22 @@ Public Module Session
                 seen.Add(opened)
                 Session.Opened.Add(If(opened.Name = "", opened.GetType.Name, opened.Name))
                 If opened.GetType.Name = "MessageBoxForm" Then Messages.Add(MessageOf(opened))
-                Try
-                    If queue.Count = 0 Then Throw New Exception("unexpected " & Session.Opened.Last & " " & MessageOf(opened))
-                    queue.Dequeue()(opened)
-                Catch ex As Exception
-                    Failures.Add(ex.Message)
-                    opened.Close()
-                End Try
+                If queue.Count = 0 Then
+                    Abandon("unexpected " & Session.Opened.Last & " " & MessageOf(opened))
+                Else
+                    Dim handler As Action(Of Form) = queue.Dequeue()
+                    Post(Sub() handler(opened))
+                End If
             End Sub
         watch.Start()
+    End Sub
+
+    ''' <summary>Records the failure and closes every form, so that no loop waits on.</summary>
+    Private Sub Abandon(ByVal failure As String)
+        Failures.Add(failure)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse.ToList()
+            f.Close()
+        Next
     End Sub
 
     Public Sub StopExpect()
@@ -170,10 +186,11 @@ Public MustInherit Class FormTest
 
     <TearDown>
     Public Sub Finish()
-        StopExpect()
+        Expect()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Close()
         Next
+        StopExpect()
         Assert.That(Failures, [Is].Empty)
     End Sub
 End Class
