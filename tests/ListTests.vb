@@ -200,6 +200,7 @@ Public Class ListTests
         doubleClick.Invoke(Grid(list), {New DataGridViewCellEventArgs(1, 0)})
         Assert.That(Opened, [Is].EqualTo({"ICUpdtOPupd"}))
         list.Close()
+        StopExpect()
         sAccess = "1011"
         list = OpenList()
         Expect()
