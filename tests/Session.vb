@@ -141,16 +141,16 @@ Public Module Session
         watch = New Timer With {.Interval = 100}
         AddHandler watch.Tick,
             Sub()
-                Dim opened As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not seen.Contains(f))
-                If opened Is Nothing Then Exit Sub
-                seen.Add(opened)
-                Session.Opened.Add(If(opened.Name = "", opened.GetType.Name, opened.Name))
-                If opened.GetType.Name = "MessageBoxForm" Then Messages.Add(MessageOf(opened))
+                Dim newForm As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not seen.Contains(f))
+                If newForm Is Nothing Then Exit Sub
+                seen.Add(newForm)
+                Opened.Add(If(newForm.Name = "", newForm.GetType.Name, newForm.Name))
+                If newForm.GetType.Name = "MessageBoxForm" Then Messages.Add(MessageOf(newForm))
                 If queue.Count = 0 Then
-                    Abandon("unexpected " & Session.Opened.Last & " " & MessageOf(opened))
+                    Abandon("unexpected " & Opened.Last & " " & MessageOf(newForm))
                 Else
                     Dim handler As Action(Of Form) = queue.Dequeue()
-                    Post(Sub() handler(opened))
+                    Post(Sub() handler(newForm))
                 End If
             End Sub
         watch.Start()

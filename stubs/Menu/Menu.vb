@@ -1,3 +1,4 @@
+' Stand-in for the company's menu program, which opens this component after its login.
 Imports System.Configuration
 Imports System.IO
 Imports System.Windows.Forms
