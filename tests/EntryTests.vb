@@ -71,7 +71,7 @@ Public Class EntryTests
         Ctl(Of Button)(list, "BAdd").PerformClick()
         Assert.That(Rows("select vochno from ictran where brancode=1 order by vochno").Rows.Cast(Of DataRow).Select(Function(r) r(0)),
                     [Is].EqualTo({"260400007", "260400008"}))
-        Dim rowOfNew As Integer = Grid(list).Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("DocNo").Value.ToString = "260400008").Index
+        Dim rowOfNew As Integer = Array.IndexOf(Docs(list), "260400008")
         Assert.That(Grid(list).SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex), [Is].EqualTo({rowOfNew}))
     End Sub
 

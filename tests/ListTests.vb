@@ -15,10 +15,6 @@ Public Class ListTests
         AddLine(1, "P1", 101, 1, 99, 1, "20271231", "S1", vochtype:="PUR")
     End Sub
 
-    Private Function Docs(ByVal list As Form) As String()
-        Return Grid(list).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DocNo").Value.ToString).ToArray
-    End Function
-
     Private Function Total(ByVal list As Form, ByVal name As String) As Double
         Return Val(Ctl(Of TextBox)(list, name).Text)
     End Function

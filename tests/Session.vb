@@ -64,6 +64,11 @@ Public Module Session
         Return Ctl(Of DataGridView)(form, "FindGrid")
     End Function
 
+    ''' <summary>The document numbers of the list's rows, in order.</summary>
+    Public Function Docs(ByVal list As Form) As String()
+        Return Grid(list).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("DocNo").Value.ToString).ToArray
+    End Function
+
     ''' <summary>The text of a message box, which Mono draws rather than holds in a control.</summary>
     Public Function MessageOf(ByVal box As Form) As String
         Dim field As FieldInfo = box.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)

@@ -1,13 +1,10 @@
-' Stand-in for the company's menu program, which opens this component after its login.
+' Stand-in for the company's menu program: after its login it sets the session values from
+' App.config and opens the opening-stock list.
 Imports System.Configuration
 Imports System.IO
 Imports System.Windows.Forms
 Imports GALNODEX
 
-''' <summary>
-''' Stand-in for the company's menu program: after its login it sets the session values from
-''' App.config and opens the opening-stock list.
-''' </summary>
 Module Menu
     Sub Main()
         Dim s As Specialized.NameValueCollection = ConfigurationManager.AppSettings
