@@ -42,10 +42,13 @@ Public Module DBFunctions
         Return CStr(dt.Rows(0)(0))
     End Function
 
-    ''' <summary>Runs a statement; gives "" when it ran, else the error's message.</summary>
-    Public Function exec_sql(ByVal dsnType As String, ByVal dsnStr As String, ByVal query As String) As String
+    ''' <summary>Runs a statement; gives "" when it ran, else the error's message. Values are handed in as @p0, @p1 and so on.</summary>
+    Public Function exec_sql(ByVal dsnType As String, ByVal dsnStr As String, ByVal query As String, ByVal ParamArray values() As Object) As String
         Try
             Using cn As New MySqlConnection(dsnStr), cmd As New MySqlCommand(Dialect(dsnType, query), cn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
                 cn.Open()
                 cmd.ExecuteNonQuery()
             End Using

@@ -134,6 +134,8 @@ Public Class ICUpdtOP
                 End If
             End If
             cmdSwBranch.Text = branch & " - " & branchname
+            ' The locations bound above are the login branch's; they are reloaded for this one.
+            bindloca()
         Else
             Dim branch As Integer = Val(brancode.Text)
             sBranCode = Val(brancode.Text)
@@ -253,13 +255,13 @@ Public Class ICUpdtOP
         End If
         ' expdate is compared as text against today in yyyyMMdd form. This ordering holds only
         ' while expdate uses the same fixed-width digits. For example, "20240131" sorts before
-        ' "20240201". EXPIRED needs a non-blank date on or before today. NOT-EXPIRED also accepts
-        ' a blank date.
+        ' "20240201". EXPIRED needs a non-blank date on or before today. NOT-EXPIRED needs a date
+        ' after today, or a blank date.
         If Len(Trim(expirytype.Text)) > 0 And Trim(expirytype.Text) <> "ALL" Then
             If Trim(expirytype.Text) = "EXPIRED" Then
                 mFindQuery = mFindQuery + "and (len(ltrim(rtrim(isnull(a.expdate,''))))>0 and ltrim(rtrim(isnull(a.expdate,'')))<='" + Format(Now, "yyyyMMdd") + "') "
             Else
-                mFindQuery = mFindQuery + "and (len(ltrim(rtrim(isnull(a.expdate,''))))<=0 or ltrim(rtrim(isnull(a.expdate,'')))>='" + Format(Now, "yyyyMMdd") + "') "
+                mFindQuery = mFindQuery + "and (len(ltrim(rtrim(isnull(a.expdate,''))))<=0 or ltrim(rtrim(isnull(a.expdate,'')))>'" + Format(Now, "yyyyMMdd") + "') "
             End If
         End If
         mFindQuery = mFindQuery + "order by 1,2,3,4,5,6 "
@@ -307,20 +309,18 @@ Public Class ICUpdtOP
         tamount.Text = dtFindHelpData.Compute("sum(AMOUNT)", "")
         On Error GoTo 0
 
-        ' After an edit, the row whose DocNo starts with the saved number is scrolled into view
-        ' and selected. Only the first match counts.
+        ' After an edit, the first row whose DocNo is the saved number is scrolled into view and
+        ' selected, once: the number is cleared after it.
         If Len(Trim(sSelectedDocNo)) <> 0 Then
             MDocNo = sSelectedDocNo
             Dim r As Integer
             FindGrid.ClearSelection()
             On Error Resume Next
             For r = 0 To FindGrid.Rows.Count - 1
-                If CStr(FindGrid.Rows(r).Cells("docno").Value).StartsWith(MDocNo) Then
+                If CStr(FindGrid.Rows(r).Cells("docno").Value) = MDocNo Then
                     FindGrid.FirstDisplayedScrollingRowIndex = r
                     FindGrid.Item(0, r).Selected = True
-                    ' Exit Sub returns before sSelectedDocNo is cleared, so the saved number stays
-                    ' set after a match.
-                    Exit Sub
+                    Exit For
                 End If
             Next
             On Error GoTo 0
@@ -346,6 +346,7 @@ Public Class ICUpdtOP
             With f
                 .WebBrowser1.DocumentText = rpth
                 .ShowDialog()
+                .Dispose()
             End With
         End If
     End Sub
@@ -368,6 +369,7 @@ Public Class ICUpdtOP
             .sysbatchid.Text = ""
             .itemcode.Text = 0
             .ShowDialog()
+            .Dispose()
         End With
         ' Refreshes after the dialog closes so the new entry and the totals show.
         Find_Now()
@@ -498,26 +500,18 @@ Public Class ICUpdtOP
                 .Append("</tr>")
             Next
 
-            ' The totals row has a fixed twelve cells, independent of which columns were printed
-            ' above. Any change to the printed columns needs this row adjusted by hand to keep the
-            ' quantity and amount under their headings.
+            ' The totals row opens with an empty cell for each printed column before the one left
+            ' of Qty, so "Total : " stands just left of the quantity, and the quantity and amount
+            ' stand under their headings.
             .Append("<tr align='center' valign='top'>")
-            .Append("<td align='center' valign='top' style='border: solid 1px blue;'>")
-            .Append("</td>")
-            .Append("<td align='center' valign='top' style='border: solid 1px blue;'>")
-            .Append("</td>")
-            .Append("<td align='center' valign='top' style='border: solid 1px blue;'>")
-            .Append("</td>")
-            .Append("<td align='center' valign='top' style='border: solid 1px blue;'>")
-            .Append("</td>")
-            .Append("<td align='center' valign='top' style='border: solid 1px blue;'>")
-            .Append("</td>")
-            .Append("<td align='center' valign='top' style='border: solid 1px blue;'>")
-            .Append("</td>")
-            .Append("<td align='center' valign='top' style='border: solid 1px blue;'>")
-            .Append("</td>")
-            .Append("<td align='center' valign='top' style='border: solid 1px blue;'>")
-            .Append("</td>")
+            Dim leading As Integer = -1
+            For column = 0 To FindGrid.Columns("Qty").Index - 1
+                If HeaderColString.Contains(FindGrid.Columns(column).Name.ToUpper) = True Then leading = leading + 1
+            Next
+            For column = 1 To leading
+                .Append("<td align='center' valign='top' style='border: solid 1px blue;'>")
+                .Append("</td>")
+            Next
             .Append("<td align='left' valign='top' style='border: solid 1px blue;'>")
             .Append("Total : ")
             .Append("</td>")
@@ -597,6 +591,7 @@ Public Class ICUpdtOP
                         .docno.Text = trancode
                         .itemcode.Text = itemcode
                         .ShowDialog()
+                        .Dispose()
                     End With
                     Find_Now()
                 End If
@@ -649,12 +644,13 @@ Public Class ICUpdtOP
                     If ans = vbYes Then
                         misErrors = VariantType.Empty
                         mErrMessage = ""
-                        ' Cancels every OP row of this item in the document, across all its
-                        ' batches. This must run first so the rebuild below, which skips cancelled
-                        ' rows, leaves this entry out.
+                        ' Cancels the OP row of this item in the document under the selected
+                        ' system batch, the one batch checked above and rebuilt below. This must
+                        ' run first so the rebuild, which skips cancelled rows, leaves this entry out.
                         mQuery = "Update ictran set iscancel=1 Where brancode=" & Val(brancode.Text) & " and vochtype='OP' and "
                         mQuery = mQuery & "vochno='" & trancode & "' and itemcode=" & Val(itemcode) & " "
-                        mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+                        mQuery = mQuery & "and isnull(sysbatchid,'')=@p0 "
+                        mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, MSysBatchId)
                         If Len(Trim(mErrMessage)) > 0 Then
                             ' A failed cancel stops here before the batch cost data is touched.
                             ' Failures in the later steps are only shown, and the remaining steps

@@ -320,7 +320,7 @@ Public Class ICUpdtOPupd
         ' A system batch id is made only when the field is empty. An edited line keeps its id, so
         ' its ictraninw rows are matched and rebuilt rather than orphaned.
         If Len(Trim(sysbatchid.Text)) <= 0 Then
-            msysbatchid = Trim(itemcode.Text) + "_" + Format(Now, "yyyyMMddhhmmss")
+            msysbatchid = Trim(itemcode.Text) + "_" + Format(Now, "yyyyMMddHHmmss")
             sysbatchid.Text = msysbatchid
         End If
         ' The batch id is always rebuilt from item code and expiry, e.g. item 1234 with expiry
@@ -605,6 +605,7 @@ Public Class ICUpdtOPupd
             Dim dialog As New ADPickDate
             With dialog
                 .ShowDialog()
+                .Dispose()
             End With
             If IsPickDate = True Then
                 expdate1.Text = sPickDate
@@ -628,8 +629,8 @@ Public Class ICUpdtOPupd
             itembatchno.Text = HelpShow("itembatchno", Me.Name, itemcode.Text, "itembatchno", Val(brancode.Text), "")
             If Len(Trim(itembatchno.Text)) <> 0 Then
                 mQuery = "select * from ictraninw where (iscancel is null or iscancel<=0) and itemcode=" & Val(itemcode.Text) & " "
-                mQuery = mQuery & "and itembatchno='" & SqlStr(Trim(itembatchno.Text)) & "' "
-                dt = getdata(dsnCompType, dsnCompStr, mQuery)
+                mQuery = mQuery & "and itembatchno='" & SqlStr(Trim(itembatchno.Text)) & "' and brancode=@p0 "
+                dt = getdata(dsnCompType, dsnCompStr, mQuery, Val(brancode.Text))
                 If dt.Rows.Count >= 1 Then
 
                     If IsDBNull(dt.Rows(0)("mrprate")) Then

@@ -165,7 +165,7 @@ Public Class EntryTests
         AddLine(1, "260400001", 101, 1, 10, 12.5, "20271231", "SB7")
         Sql("update ictran set itembatchno='B7', mrprate=20")
         Sql("insert into ictraninw(brancode,itemcode,itembatchno,mrprate,expdate,batchid,sysbatchid,costqty,costrate,costamnt) " &
-            "values(1,101,'B7',20,'20271231','101_20271231','SB7',10,12.5,125),(2,101,'B9',20,'20271231','101_20271231','SB9',1,1,1)")
+            "values(2,101,'B7',99,'20291231','101_20291231','SB9',1,1,1),(1,101,'B7',20,'20271231','101_20271231','SB7',10,12.5,125)")
         Dim f As ICUpdtOPupd = OpenEntry()
         Fill(f, "101", "5", "0")
         Dim offered As String() = Nothing

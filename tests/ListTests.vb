@@ -122,6 +122,8 @@ Public Class ListTests
         sLinkBranch = "2"
         Dim list As ICUpdtOP = OpenList()
         Assert.That(Tool(list, "cmdSwBranch").Text, [Is].EqualTo("2 - City Branch"))
+        Dim locations As ComboBox = Ctl(Of ComboBox)(list, "locadesc")
+        Assert.That(locations.Items.Cast(Of DataRowView).Select(Function(r) r("locadesc")), [Is].EqualTo({"City Counter", "City Godown"}))
         Assert.That(Docs(list), [Is].EqualTo({"260400001"}))
         Assert.That(Total(list, "tQTY"), [Is].EqualTo(7))
     End Sub
@@ -131,18 +133,20 @@ Public Class ListTests
         AddLines()
         AddLine(1, "A1", 101, 1, 5, 20, "20271231", "S1", vochtype:="ADJ")
         AddLine(1, "X1", 101, 1, 3, 20, "20271231", "S1", vochtype:="SAL")
+        AddLine(1, "260400001", 101, 1, 6, 10, "20281231", "S5")
         Dim list As ICUpdtOP = OpenList()
-        SelectDoc(list, "260400001")
+        Grid(list).CurrentCell = Grid(list).Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("SysBatchId").Value.ToString = "S1").Cells(1)
         Expect(Press("Yes"), Press("OK"))
         Ctl(Of Button)(list, "BDel").PerformClick()
         Assert.That(Messages, [Is].EqualTo({"Are You Sure, Delete this Entry?", "Entry Cancelled Seccessfully!"}))
-        Assert.That(Rows("select iscancel from ictran where vochno='260400001' and brancode=1").Rows(0)(0), [Is].EqualTo(1))
+        Assert.That(Rows("select concat(sysbatchid,'=',iscancel) from ictran where vochno='260400001' and brancode=1 order by 1").Rows.Cast(Of DataRow).Select(Function(r) r(0)),
+                    [Is].EqualTo({"S1=1", "S5=0"}))
         Dim batch As DataTable = Rows("select costqty,costamnt,costrate from ictraninw where sysbatchid='S1'")
         Assert.That(batch.Rows.Count, [Is].EqualTo(1))
         Assert.That(batch.Rows(0)("costqty"), [Is].EqualTo(104))
         Assert.That(batch.Rows(0)("costamnt"), [Is].EqualTo(199))
         Assert.That(batch.Rows(0)("costrate"), [Is].EqualTo(1.9135))
-        Assert.That(Docs(list), [Is].EqualTo({"260400003", "260400002"}))
+        Assert.That(Docs(list), [Is].EqualTo({"260400001", "260400003", "260400002"}))
     End Sub
 
     <Test>
