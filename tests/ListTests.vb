@@ -19,6 +19,15 @@ Public Class ListTests
         Return Val(Ctl(Of TextBox)(list, name).Text)
     End Function
 
+    ''' <summary>The list shows branch 2: its name, its locations, its one line and its total.</summary>
+    Private Sub ListsCityBranch(ByVal list As Form)
+        Assert.That(Tool(list, "cmdSwBranch").Text, [Is].EqualTo("2 - City Branch"))
+        Dim locations As ComboBox = Ctl(Of ComboBox)(list, "locadesc")
+        Assert.That(locations.Items.Cast(Of DataRowView).Select(Function(r) r("locadesc")), [Is].EqualTo({"City Counter", "City Godown"}))
+        Assert.That(Docs(list), [Is].EqualTo({"260400001"}))
+        Assert.That(Total(list, "tQTY"), [Is].EqualTo(7))
+    End Sub
+
     Private Sub SelectDoc(ByVal list As Form, ByVal docno As String)
         Grid(list).CurrentCell = Grid(list).Rows(Array.IndexOf(Docs(list), docno)).Cells(1)
     End Sub
@@ -97,11 +106,7 @@ Public Class ListTests
         Dim list As ICUpdtOP = OpenList()
         Expect(Pick("brancode", "2"))
         Tool(list, "cmdSwBranch").PerformClick()
-        Assert.That(Tool(list, "cmdSwBranch").Text, [Is].EqualTo("2 - City Branch"))
-        Dim locations As ComboBox = Ctl(Of ComboBox)(list, "locadesc")
-        Assert.That(locations.Items.Cast(Of DataRowView).Select(Function(r) r("locadesc")), [Is].EqualTo({"City Counter", "City Godown"}))
-        Assert.That(Docs(list), [Is].EqualTo({"260400001"}))
-        Assert.That(Total(list, "tQTY"), [Is].EqualTo(7))
+        ListsCityBranch(list)
     End Sub
 
     <Test>
@@ -121,11 +126,7 @@ Public Class ListTests
         sLinkDoc = "260400001"
         sLinkBranch = "2"
         Dim list As ICUpdtOP = OpenList()
-        Assert.That(Tool(list, "cmdSwBranch").Text, [Is].EqualTo("2 - City Branch"))
-        Dim locations As ComboBox = Ctl(Of ComboBox)(list, "locadesc")
-        Assert.That(locations.Items.Cast(Of DataRowView).Select(Function(r) r("locadesc")), [Is].EqualTo({"City Counter", "City Godown"}))
-        Assert.That(Docs(list), [Is].EqualTo({"260400001"}))
-        Assert.That(Total(list, "tQTY"), [Is].EqualTo(7))
+        ListsCityBranch(list)
     End Sub
 
     <Test>
