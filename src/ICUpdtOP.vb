@@ -5,13 +5,13 @@ Imports System.Drawing.Printing
 Imports System.IO
 Imports System.Drawing.Drawing2D
 Public Class ICUpdtOP
-    Dim ActiInit As VariantType
-    Dim CurRec As VariantType
-    Dim AddMode As VariantType
-    Dim misErrors As VariantType
+    Dim ActiInit As Integer
+    Dim CurRec As Integer
+    Dim AddMode As Integer
+    Dim misErrors As Integer
     Dim mQuery As String
-    Dim MaxCode As VariantType
-    Dim CurrCode As VariantType
+    Dim MaxCode As Integer
+    Dim CurrCode As Integer
     Dim MDocNo As String = ""
     Dim dtFindHelpData As DataTable
     Dim mFindQuery As String
@@ -83,11 +83,11 @@ Public Class ICUpdtOP
         AlowDel = Mid$(sAccess, 3, 1) = "1"
         AlowPrnt = Mid$(sAccess, 4, 1) = "1"
 
-        ' Empty is zero, so AddMode starts at 0. cmdSwBranch_Click relies on this and only allows
-        ' a branch switch while AddMode is not positive.
-        ActiInit = VariantType.Empty
-        CurRec = VariantType.Empty
-        AddMode = VariantType.Empty
+        ' AddMode starts at 0. cmdSwBranch_Click relies on this and only allows a branch switch
+        ' while AddMode is not positive.
+        ActiInit = 0
+        CurRec = 0
+        AddMode = 0
 
         Me.Tag = sFormpara
 
@@ -113,8 +113,8 @@ Public Class ICUpdtOP
         ' location text means Find_Now applies no location filter, so the first list covers every
         ' location of the branch.
         bindloca()
-        CurRec = VariantType.Empty
-        AddMode = VariantType.Empty
+        CurRec = 0
+        AddMode = 0
 
         ' A linked document takes its branch from sLinkBranch and overrides the login branch shown
         ' in brancode.
@@ -642,7 +642,7 @@ Public Class ICUpdtOP
 
                     Dim ans As Object = MsgBox("Are You Sure, Delete this Entry?", MsgBoxStyle.YesNo, "Question")
                     If ans = vbYes Then
-                        misErrors = VariantType.Empty
+                        misErrors = 0
                         mErrMessage = ""
                         ' Cancels the OP row of this item in the document under the selected
                         ' system batch, the one batch checked above and rebuilt below. This must

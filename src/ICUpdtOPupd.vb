@@ -5,10 +5,10 @@ Imports System.Data.OleDb
 Imports MySql.Data.MySqlClient
 Public Class ICUpdtOPupd
 
-    Private ActiInit As VariantType
-    Private CurRec As VariantType
-    Private AddMode As VariantType
-    Private misErrors, MaxCode, CurrCode As VariantType
+    Private ActiInit As Integer
+    Private CurRec As Integer
+    Private AddMode As Integer
+    Private misErrors, MaxCode, CurrCode As Integer
     Private mQuery As String
     Private mtranno As Integer
     Private dtFindHelpData As DataTable
@@ -82,7 +82,7 @@ Public Class ICUpdtOPupd
         ' below find their entries.
         BindStockTypes()
         bindlocadesc()
-        AddMode = VariantType.Null
+        AddMode = 1
         mQuery = "Select * from adyears where yearid='" & SqlStr(sYearId) & "' "
         dt = getdata(dsnCompType, dsnCompStr, mQuery)
         If dt.Rows.Count >= 1 Then
@@ -256,7 +256,7 @@ Public Class ICUpdtOPupd
         End If
         ' Each check runs only while no earlier check failed, so at most one warning is shown per
         ' save.
-        misErrors = VariantType.Empty
+        misErrors = 0
 
 
         If misErrors <= 0 And Val(itemcode.Text) <= 0 Then
@@ -289,7 +289,7 @@ Public Class ICUpdtOPupd
         End If
 
         txtMessage.Text = ""
-        misErrors = VariantType.Empty       'Error Tracking Variable
+        misErrors = 0       'Error Tracking Variable
         mErrMessage = ""
         'End Of Validation
         If Val(docno.Text) <= 0 Or docno.Text = "**NEW**" Then
