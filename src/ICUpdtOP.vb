@@ -5,24 +5,17 @@ Imports System.Drawing.Printing
 Imports System.IO
 Imports System.Drawing.Drawing2D
 Public Class ICUpdtOP
-    Dim ActiInit As Integer
-    Dim CurRec As Integer
     Dim AddMode As Integer
     Dim misErrors As Integer
     Dim mQuery As String
-    Dim MaxCode As Integer
-    Dim CurrCode As Integer
     Dim MDocNo As String = ""
     Dim dtFindHelpData As DataTable
     Dim mFindQuery As String
-    Dim mFindCond As String
     Dim mErrMessage As String
     Dim AlowAdd As Boolean
     Dim AlowEdt As Boolean
     Dim AlowDel As Boolean
     Dim AlowPrnt As Boolean
-    Dim mCurrDate As Date
-    Dim dtTable As New DataTable("RptTable")
     Dim MSysBatchId As String = ""
     ''' <summary>
     ''' Turns Enter into Tab for common input controls, so Enter moves focus to the next field
@@ -85,8 +78,6 @@ Public Class ICUpdtOP
 
         ' AddMode starts at 0. cmdSwBranch_Click relies on this and only allows a branch switch
         ' while AddMode is not positive.
-        ActiInit = 0
-        CurRec = 0
         AddMode = 0
 
         Me.Tag = sFormpara
@@ -94,7 +85,6 @@ Public Class ICUpdtOP
         cmdSwBranch.Visible = True
         cmdSwBranch.Text = sBranCode & " - " & sBranDesc
         brancode.Text = sBranCode
-        mCurrDate = Now()
 
         KeyPreview = True
         TabControl1.SelectedTab = TabPage1
@@ -113,7 +103,6 @@ Public Class ICUpdtOP
         ' location text means Find_Now applies no location filter, so the first list covers every
         ' location of the branch.
         bindloca()
-        CurRec = 0
         AddMode = 0
 
         ' A linked document takes its branch from sLinkBranch and overrides the login branch shown

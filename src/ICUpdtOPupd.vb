@@ -5,18 +5,10 @@ Imports System.Data.OleDb
 Imports MySql.Data.MySqlClient
 Public Class ICUpdtOPupd
 
-    Private ActiInit As Integer
-    Private CurRec As Integer
     Private AddMode As Integer
-    Private misErrors, MaxCode, CurrCode As Integer
+    Private misErrors As Integer
     Private mQuery As String
-    Private mtranno As Integer
-    Private dtFindHelpData As DataTable
-    Private mFindQuery As String
-    Private mFindCond As String
     Private mErrMessage As String
-    Private AlowAdd As Boolean, AlowEdt As Boolean, AlowDel As Boolean, AlowPrnt As Boolean
-    Private mCurrDate As Date
 
     ''' <summary>
     ''' Enter on the listed control types is turned into Tab, so data entry moves field to field.
