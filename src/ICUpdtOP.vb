@@ -1,9 +1,3 @@
-Imports System.Math
-Imports MySql.Data.MySqlClient
-Imports System.Data.OleDb
-Imports System.Drawing.Printing
-Imports System.IO
-Imports System.Drawing.Drawing2D
 Public Class ICUpdtOP
     Dim AddMode As Integer
     Dim misErrors As Integer

@@ -1,8 +1,3 @@
-Imports System.Math
-Imports System.IO
-Imports System.Data
-Imports System.Data.OleDb
-Imports MySql.Data.MySqlClient
 Public Class ICUpdtOPupd
 
     Private AddMode As Integer
