@@ -53,12 +53,12 @@ Public Class ICUpdtOP
     End Function
     Private Sub ICUpdtOP_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim vheader As String = ""
-        Dim fldr As String
-        fldr = Me.GetType.Assembly.GetName.Name
-        fldr = fldr & ".dll"
-        If System.IO.File.Exists(sComponentpath & "\" & fldr) = True Then
+        Dim dllName As String
+        dllName = Me.GetType.Assembly.GetName.Name
+        dllName = dllName & ".dll"
+        If System.IO.File.Exists(sComponentpath & "\" & dllName) = True Then
             Dim FileVersionInfo As Object
-            FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(sComponentpath & "\" & fldr)
+            FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(sComponentpath & "\" & dllName)
             vheader = FileVersionInfo.FileVersion.ToString
         End If
         Me.Text = sMenudesc & " @ " & sCompName & " (" & sUserId & ") Ver. " & vheader
@@ -320,14 +320,14 @@ Public Class ICUpdtOP
         TabControl1.SelectedTab = TabPage1
         If destout = 1 Or destout = 2 Then
             Me.Cursor = Cursors.AppStarting
-            Dim rpth As String = ""
+            Dim html As String = ""
             ' The HTML goes straight to the browser control as a string and is never written to
             ' disk.
-            rpth = ConvertToHtmlFile()
+            html = ConvertToHtml()
             Me.Cursor = Cursors.Default
             Dim f As New ShowHTMLRpt
             With f
-                .WebBrowser1.DocumentText = rpth
+                .WebBrowser1.DocumentText = html
                 .ShowDialog()
                 .Dispose()
             End With
@@ -360,13 +360,13 @@ Public Class ICUpdtOP
     Private Sub FindGrid_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles FindGrid.CellDoubleClick
         If BEdt.Enabled Then EditMe()
     End Sub
-    Private Sub FindGrid_DoubleClick1(sender As Object, e As EventArgs) Handles FindGrid.DoubleClick
+    Private Sub FindGrid_DoubleClick(sender As Object, e As EventArgs) Handles FindGrid.DoubleClick
     End Sub
     ''' <summary>
     ''' Builds the report from the grid as currently filtered and shown, so it prints exactly what
     ''' the user sees.
     ''' </summary>
-    Private Function ConvertToHtmlFile() As String
+    Private Function ConvertToHtml() As String
         Dim row As Integer
         Dim column As Integer
         Dim strToPrint As New System.Text.StringBuilder()
@@ -518,7 +518,7 @@ Public Class ICUpdtOP
             .Append("</html>")
 
 
-            ConvertToHtmlFile = .ToString()
+            ConvertToHtml = .ToString()
         End With
     End Function
     Private Sub BEdt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BEdt.Click

@@ -50,17 +50,17 @@ Public Class ICUpdtOPupd
         'in the form 'KeyPreview' property should be set true
     End Function
 
-    Private Sub OEUpdtSQT_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ICUpdtOPupd_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim dt As DataTable
         Dim nVersion As String = ""
-        Dim nstrQuery As String
-        Dim sAppName As String = Me.GetType.Assembly.GetName.Name
-        sAppName = sAppName + ".dll"
+        Dim expiry As String
+        Dim dllName As String = Me.GetType.Assembly.GetName.Name
+        dllName = dllName + ".dll"
         ' The version is the file version of this assembly's dll in sComponentpath. It stays empty
         ' when that file is absent.
-        If System.IO.File.Exists(sComponentpath & "\" & sAppName) Then
+        If System.IO.File.Exists(sComponentpath & "\" & dllName) Then
             Dim FVI As Object
-            FVI = FileVersionInfo.GetVersionInfo(sComponentpath & "\" & sAppName)
+            FVI = FileVersionInfo.GetVersionInfo(sComponentpath & "\" & dllName)
             nVersion = FVI.FileVersion.ToString
         End If
         Me.Text = sMenudesc & " @ " & sCompName & " (" & sUserId & ") Ver. " & nVersion
@@ -102,12 +102,12 @@ Public Class ICUpdtOPupd
 
             If IsDBNull(dt.Rows(0)("expdate")) Then
             Else
-                nstrQuery = Trim(dt.Rows(0)("expdate"))
-                If Len(Trim(nstrQuery)) > 0 Then
+                expiry = Trim(dt.Rows(0)("expdate"))
+                If Len(Trim(expiry)) > 0 Then
                     ' The stored yyyyMMdd text is rearranged to yyyy-MM-dd before CDate, so the
                     ' conversion does not depend on the machine's date order.
-                    nstrQuery = Mid(nstrQuery, 1, 4) & "-" & Mid(nstrQuery, 5, 2) & "-" & Mid(nstrQuery, 7, 2)
-                    expdate.Value = CDate(nstrQuery)
+                    expiry = Mid(expiry, 1, 4) & "-" & Mid(expiry, 5, 2) & "-" & Mid(expiry, 7, 2)
+                    expdate.Value = CDate(expiry)
                 End If
             End If
 
@@ -611,7 +611,7 @@ Public Class ICUpdtOPupd
 
     Private Sub h_itembatchno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles h_itembatchno.Click
         Dim dt As DataTable
-        Dim nstrQuery As String
+        Dim expiry As String
         If AddMode >= 1 Then
             itembatchno.Text = HelpShow("itembatchno", Me.Name, itemcode.Text, "itembatchno", Val(brancode.Text), "")
             If Len(Trim(itembatchno.Text)) <> 0 Then
@@ -629,10 +629,10 @@ Public Class ICUpdtOPupd
                     Else
                         ' Setting the expiry raises ValueChanged, which derives a batch id. The
                         ' stored batchid is assigned after it, so the stored value wins.
-                        nstrQuery = Trim(dt.Rows(0)("expdate"))
-                        If Len(Trim(nstrQuery)) > 0 Then
-                            nstrQuery = Mid(nstrQuery, 1, 4) & "-" & Mid(nstrQuery, 5, 2) & "-" & Mid(nstrQuery, 7, 2)
-                            expdate.Value = CDate(nstrQuery)
+                        expiry = Trim(dt.Rows(0)("expdate"))
+                        If Len(Trim(expiry)) > 0 Then
+                            expiry = Mid(expiry, 1, 4) & "-" & Mid(expiry, 5, 2) & "-" & Mid(expiry, 7, 2)
+                            expdate.Value = CDate(expiry)
                         End If
                     End If
 

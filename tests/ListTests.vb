@@ -216,7 +216,7 @@ Public Class ListTests
         Expect(Sub(f) f.Close())
         Tool(list, "cmdPrvw").PerformClick()
         Assert.That(Opened, [Is].EqualTo({"ShowHTMLRpt"}))
-        Dim html As String = CStr(GetType(ICUpdtOP).GetMethod("ConvertToHtmlFile", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, Nothing))
+        Dim html As String = CStr(GetType(ICUpdtOP).GetMethod("ConvertToHtml", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, Nothing))
         Assert.That(html, Does.Contain("<td align='center' valign='top' style='border: solid 1px blue;'>Doc</td>"))
         Assert.That(html, Does.Not.Contain(">ItemExpiry<"))
         Assert.That(html, Does.Contain(">125.00</td>"))
