@@ -20,7 +20,7 @@ Public Class ICUpdtOP
         Dim KeyCode As Keys = CType(msg.WParam.ToInt32(), Keys)
         Select Case KeyCode
             Case Keys.Enter
-                Select Case ActiveControl.GetType().Name.Trim.ToString.ToUpper
+                Select Case ActiveControl.GetType().Name.ToUpper
                     Case "NumericUpDown".ToUpper
                         System.Windows.Forms.SendKeys.Send("{tab}")
                         Return True
@@ -57,9 +57,7 @@ Public Class ICUpdtOP
         dllName = Me.GetType.Assembly.GetName.Name
         dllName = dllName & ".dll"
         If System.IO.File.Exists(sComponentpath & "\" & dllName) = True Then
-            Dim FileVersionInfo As Object
-            FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(sComponentpath & "\" & dllName)
-            vheader = FileVersionInfo.FileVersion.ToString
+            vheader = FileVersionInfo.GetVersionInfo(sComponentpath & "\" & dllName).FileVersion.ToString
         End If
         Me.Text = sMenudesc & " @ " & sCompName & " (" & sUserId & ") Ver. " & vheader
 
@@ -248,7 +246,6 @@ Public Class ICUpdtOP
             End If
         End If
         mFindQuery = mFindQuery + "order by 1,2,3,4,5,6 "
-        dtFindHelpData = New DataTable("FindHelpData")
 
         dtFindHelpData = DBFunctions.getdataseq(dsnCompType, dsnCompStr, mFindQuery)
         FindGrid.DataSource = dtFindHelpData.DefaultView
@@ -623,8 +620,7 @@ Public Class ICUpdtOP
 
                     sSelectedDocNo = trancode
 
-                    Dim ans As Object = MsgBox("Are You Sure, Delete this Entry?", MsgBoxStyle.YesNo, "Question")
-                    If ans = vbYes Then
+                    If MsgBox("Are You Sure, Delete this Entry?", MsgBoxStyle.YesNo, "Question") = vbYes Then
                         misErrors = 0
                         mErrMessage = ""
                         ' Cancels the OP row of this item in the document under the selected

@@ -16,7 +16,7 @@ Public Class ICUpdtOPupd
         keyCode = CType(msg.WParam.ToInt32, Keys)
         Select Case keyCode
             Case Keys.Enter
-                Select Case Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Select Case Me.ActiveControl.GetType.Name.ToUpper
                     Case "NumericUpDown".ToUpper
                         SendKeys.Send("{tab}")
                         processed = True
@@ -59,9 +59,7 @@ Public Class ICUpdtOPupd
         ' The version is the file version of this assembly's dll in sComponentpath. It stays empty
         ' when that file is absent.
         If System.IO.File.Exists(sComponentpath & "\" & dllName) Then
-            Dim FVI As Object
-            FVI = FileVersionInfo.GetVersionInfo(sComponentpath & "\" & dllName)
-            nVersion = FVI.FileVersion.ToString
+            nVersion = FileVersionInfo.GetVersionInfo(sComponentpath & "\" & dllName).FileVersion.ToString
         End If
         Me.Text = sMenudesc & " @ " & sCompName & " (" & sUserId & ") Ver. " & nVersion
         brancode.Text = sBranCode
@@ -224,7 +222,6 @@ Public Class ICUpdtOPupd
     End Sub
 
     Private Sub cmdsav_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSav.Click
-        Dim msysbatchid As String
         Dim dt As DataTable
         Dim ncostamt As Double
 
@@ -286,8 +283,6 @@ Public Class ICUpdtOPupd
             ' the first number is the document date's yyMM followed by 00001.
             Dim maxqry As String
             Dim ndocname As String
-            maxqry = ""
-            ndocname = ""
             maxqry = "select max(vochno) as MaxVochno "
             maxqry = maxqry + "from ictran "
             maxqry = maxqry + "where brancode=" & Val(brancode.Text) & " and vochtype='" & SqlStr(doctype.Text) & "' "
@@ -307,8 +302,7 @@ Public Class ICUpdtOPupd
         ' A system batch id is made only when the field is empty. An edited line keeps its id, so
         ' its ictraninw rows are matched and rebuilt rather than orphaned.
         If Len(Trim(sysbatchid.Text)) <= 0 Then
-            msysbatchid = Trim(itemcode.Text) + "_" + Format(Now, "yyyyMMddHHmmss")
-            sysbatchid.Text = msysbatchid
+            sysbatchid.Text = Trim(itemcode.Text) + "_" + Format(Now, "yyyyMMddHHmmss")
         End If
         ' The batch id is always rebuilt from item code and expiry, e.g. item 1234 with expiry
         ' stored as yyyyMMdd gives 1234_ followed by those eight digits. This overrides any value
@@ -424,7 +418,6 @@ Public Class ICUpdtOPupd
                 MsgBox(mErrMessage)
             End If
 
-            ncostamt = 0
             ncostamt = 0
             ' The item average cost spans every non-cancelled line of the item in this branch,
             ' across all document types and batches. For example, +10 at costamnt 500 and a credit
