@@ -317,10 +317,9 @@ Public Class ICUpdtOP
         TabControl1.SelectedTab = TabPage1
         If destout = 1 Or destout = 2 Then
             Me.Cursor = Cursors.AppStarting
-            Dim html As String = ""
             ' The HTML goes straight to the browser control as a string and is never written to
             ' disk.
-            html = ConvertToHtml()
+            Dim html As String = ConvertToHtml()
             Me.Cursor = Cursors.Default
             Dim f As New ShowHTMLRpt
             With f
